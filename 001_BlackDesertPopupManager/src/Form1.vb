@@ -100,16 +100,23 @@ Public Class Form1
         Dim line As String
         Dim searchTerm As String = "first"
         rtbDebug.AppendText("Storing file text" & vbNewLine)
-        fileText = client.DownloadString(rtbLink.Text)
-        ' Each pass cuts the text to just after the next "first". The pass count is the page
-        ' length Mod 1000, so a 12345-character page gives passes 0 to 345, which is 346 cuts.
+        Try
+            fileText = client.DownloadString(rtbLink.Text)
+        Catch ex As Exception
+            rtbDebug.AppendText(ex.Message & vbNewLine)
+            Return Nothing
+        Finally
+            client.Dispose()
+        End Try
+        ' Each pass cuts the text to just after the next "first", while there is one. The pass count
+        ' is the page length Mod 1000, so a 12345-character page gives passes 0 to 345.
         For i = 0 To (fileText.Length Mod 1000)
-            line = fileText.Substring(fileText.IndexOf(searchTerm))
+            line = fileText.Substring(Math.Max(fileText.IndexOf(searchTerm), 0))
             If line.StartsWith("first") Then
                 fileText = line.Substring(Len("first"))
             End If
         Next
-' This label loop drops one character at a time. It ends only when the text starts with " dsa=".
+' This label loop drops one character at a time. It ends when the text starts with " dsa=", or is empty.
 reCheck:
         If fileText.StartsWith(" dsa=") Then
             rtbDebug.AppendText("Grabbing the coin code from the file." & vbNewLine)
@@ -119,6 +126,7 @@ reCheck:
             rtbDebug.AppendText(userNCoinCode & vbNewLine)
         Else
             rtbDebug.AppendText("Didnt contain info, Removing the first charcter and searching again" & vbNewLine)
+            If fileText = "" Then Return Nothing
             fileText = fileText.Substring(1)
             GoTo reCheck
         End If

@@ -38,6 +38,10 @@ Public Class Form1Tests
             Assert.Equal("1", form.lblTotalRuns.Text)
             Assert.True(form.timerCheck.Enabled)
             Assert.Equal(180000, form.timerCheck.Interval)
+            ' A page of another length is given more passes than it holds "first"s.
+            File.WriteAllText(pagePath, "first dsa= ((" & New String("x"c, 28) & "NEXT1)</p>")
+            form.btnStart.PerformClick()
+            Assert.Equal({"NEWCO)", "NEXT1)", ""}, form.rtbDiscord.Lines)
         End Using
     End Sub
 
