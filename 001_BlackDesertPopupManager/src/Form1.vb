@@ -132,16 +132,12 @@ reCheck:
         End If
         Application.DoEvents()
 
-        Dim cCode As String
-        Dim code As String = userNCoinCode
-
         rtbDebug.AppendText("found 5 letter coin code. seperating for discord output..." & vbNewLine)
 
         ' Only the length of this literal matters here. The first 28 characters of the code are
         ' dropped.
-        cCode = code.Substring(Len("getRequestResult(1)(0"",""0"")"""))
-        rtbDebug.AppendText(cCode & vbNewLine)
-        userNCoinCode = cCode
+        userNCoinCode = userNCoinCode.Substring(Len("getRequestResult(1)(0"",""0"")"""))
+        rtbDebug.AppendText(userNCoinCode & vbNewLine)
         Application.DoEvents()
         checkNewCodes()
         Return Nothing
